@@ -1,8 +1,6 @@
-Imports System.Globalization
-
 ''' <summary>
 ''' Drives the main window as a user does: each test shows a new frmMain and works its boxes and
-''' menu items. The tests share one class so that they run one at a time on one thread.
+''' menu items. The tests share one class so that they run one at a time.
 ''' </summary>
 Public Class FormTests
     Implements IDisposable
@@ -48,7 +46,7 @@ Public Class FormTests
     End Function
 
     ' Types into a box's edit field without committing it, as a user does before leaving the box.
-    Private Shared Sub Type(ByVal box As NumericUpDown, ByVal text As String)
+    Private Shared Sub TypeWithoutCommit(ByVal box As NumericUpDown, ByVal text As String)
         box.Focus()
         box.Controls.OfType(Of TextBox)().Single().Text = text
     End Sub
@@ -91,13 +89,13 @@ Public Class FormTests
     Public Sub ContextMenuConvert_ConvertsFromTheBoxThatLastHadFocus()
         ' Reading a box's Value commits its typed text, so only the other calendar's boxes are
         ' read before Convert.
-        Type(form.nudYH, "1400")
+        TypeWithoutCommit(form.nudYH, "1400")
         Assert.Equal(Today.Day & "/" & Today.Month & "/" & Today.Year, GregBoxes())
         form.MenuItem1.PerformClick()
         Assert.Equal("22/5/1980", GregBoxes())
         Assert.Equal(Label("Thursday", "22 May 1980 C.E.", "7 Rajab 1400 A.H."), form.lblDate.Text)
 
-        Type(form.nudYG, "2000")
+        TypeWithoutCommit(form.nudYG, "2000")
         Assert.Equal("7/7/1400", HijriBoxes())
         form.MenuItem1.PerformClick()
         Assert.Equal("17/2/1421", HijriBoxes())
