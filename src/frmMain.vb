@@ -231,7 +231,7 @@ Public Class frmMain
         sf = f * m ' Cube time
         ' jdn is the mean phase time as a Julian day with fraction. The corrections below are in
         ' days and are added to it.
-        jdn = 2415020.75933 + 29.53058868 * tt - 0.0001178 * f - 0.000000155 * sf + 0.00033 * System.Math.Sin(System.Math.PI / 180 * (166.56 + 132.87 * m - 0.009173 * f))
+        jdn = 2415020.75933 + 29.53058868 * tt + 0.0001178 * f - 0.000000155 * sf + 0.00033 * System.Math.Sin(System.Math.PI / 180 * (166.56 + 132.87 * m - 0.009173 * f))
         sm = System.Math.PI / 180 * (359.2242 + 29.10535608 * tt - 0.0000333 * f - 0.00000347 * sf) ' Sun's mean anomaly converted to radians
         sn = System.Math.PI / 180 * (306.0253 + 385.81691806 * tt + 0.0107306 * f + 0.00001236 * sf) ' Moon's mean anomaly converted to radians        
         m1 = System.Math.PI / 90 * (21.2964 + 390.67050646 * tt - 0.0016528 * f - 0.00000239 * sf) ' Twice the moon's argument of latitude in radians

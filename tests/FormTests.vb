@@ -83,6 +83,9 @@ Public Class FormTests
         SetHijri(1420, 9, 24)
         Assert.Equal("1/1/2000", GregBoxes())
         Assert.Equal(Label("Saturday", "1 January 2000 C.E.", "24 Ramadan 1420 A.H."), form.lblDate.Text)
+        ' Far from 1900 the new moon's time rests on the century-squared term.
+        SetHijri(40, 3, 1)
+        Assert.Equal("15/7/660", GregBoxes())
     End Sub
 
     <Fact>
@@ -163,10 +166,10 @@ Public Class FormTests
     Public Sub DatesOutsideTheRange_AreClampedToItsEnds()
         SetGreg(9999, 12, 31)
         form.nudDG.Value = 32
-        Assert.Equal("31/12/9999 3/4/9666", GregBoxes() & " " & HijriBoxes())
-        Assert.Equal(Label("Friday", "31 December 9999 C.E.", "3 Rabi' II 9666 A.H."), form.lblDate.Text)
+        Assert.Equal("31/12/9999 1/4/9666", GregBoxes() & " " & HijriBoxes())
+        Assert.Equal(Label("Friday", "31 December 9999 C.E.", "1 Rabi' II 9666 A.H."), form.lblDate.Text)
         form.nudYH.Value = -9999
-        Assert.Equal("1/1/-4713 22/8/-5499", GregBoxes() & " " & HijriBoxes())
-        Assert.Equal(Label("Monday", "1 January 4713 B.C.E.", "22 Sha'ban 5499 B.H."), form.lblDate.Text)
+        Assert.Equal("1/1/-4713 20/8/-5499", GregBoxes() & " " & HijriBoxes())
+        Assert.Equal(Label("Monday", "1 January 4713 B.C.E.", "20 Sha'ban 5499 B.H."), form.lblDate.Text)
     End Sub
 End Class
