@@ -26,8 +26,8 @@ Partial Class frmMain
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents lblDate As System.Windows.Forms.Label
     Friend WithEvents cntMain As System.Windows.Forms.ContextMenu
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuConvert As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuToday As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFileExit As System.Windows.Forms.MenuItem
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     'NOTE: The following procedure is required by the Windows Form Designer
@@ -37,8 +37,8 @@ Partial Class frmMain
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmMain))
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.cntMain = New System.Windows.Forms.ContextMenu
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
+        Me.mnuConvert = New System.Windows.Forms.MenuItem
+        Me.mnuToday = New System.Windows.Forms.MenuItem
         Me.nudMG = New System.Windows.Forms.NumericUpDown
         Me.nudMH = New System.Windows.Forms.NumericUpDown
         Me.nudDG = New System.Windows.Forms.NumericUpDown
@@ -77,16 +77,16 @@ Partial Class frmMain
         '
         'cntMain
         '
-        Me.cntMain.MenuItems.Add(Me.MenuItem1)
-        Me.cntMain.MenuItems.Add(Me.MenuItem2)
+        Me.cntMain.MenuItems.Add(Me.mnuConvert)
+        Me.cntMain.MenuItems.Add(Me.mnuToday)
         '
-        'MenuItem1
+        'mnuConvert
         '
-        Me.MenuItem1.Text = "Convert"
+        Me.mnuConvert.Text = "Convert"
         '
-        'MenuItem2
+        'mnuToday
         '
-        Me.MenuItem2.Text = "Today date"
+        Me.mnuToday.Text = "Today date"
         '
         'nudMG
         '

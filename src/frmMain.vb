@@ -488,7 +488,7 @@ Public Class frmMain
     ''' DoNothing starts True in MyVar, so these writes do not convert; clearing it at the end arms
     ''' the handlers. greg_julian runs only to set JulianDay for julian_Hijri and the weekday.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         greg_julian(Today.Year, Today.Month, Today.Day)
         julian_Hijri(JulianDay)
         nudYG.Value = Today.Year
@@ -572,7 +572,7 @@ Public Class frmMain
     ''' <summary>
     ''' Sets DoNothing itself because the writes below would otherwise convert after each box.
     ''' </summary>
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+    Private Sub mnuToday_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToday.Click
         DoNothing = True
         greg_julian(Today.Year, Today.Month, Today.Day)
         julian_Hijri(JulianDay)
@@ -590,7 +590,7 @@ Public Class frmMain
     ''' Direction comes from the box that last had focus. Before any box has focus, ConWtoW is
     ''' Nothing and nothing happens.
     ''' </summary>
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+    Private Sub mnuConvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConvert.Click
         DoNothing = True
         Select Case ConWtoW
             Case "toH"

@@ -94,13 +94,13 @@ Public Class FormTests
         ' read before Convert.
         TypeWithoutCommit(form.nudYH, "1400")
         Assert.Equal(Today.Day & "/" & Today.Month & "/" & Today.Year, GregBoxes())
-        form.MenuItem1.PerformClick()
+        form.mnuConvert.PerformClick()
         Assert.Equal("22/5/1980", GregBoxes())
         Assert.Equal(Label("Thursday", "22 May 1980 C.E.", "7 Rajab 1400 A.H."), form.lblDate.Text)
 
         TypeWithoutCommit(form.nudYG, "2000")
         Assert.Equal("7/7/1400", HijriBoxes())
-        form.MenuItem1.PerformClick()
+        form.mnuConvert.PerformClick()
         Assert.Equal("17/2/1421", HijriBoxes())
         Assert.Equal(Label("Monday", "22 May 2000 C.E.", "17 Safar 1421 A.H."), form.lblDate.Text)
     End Sub
@@ -109,7 +109,7 @@ Public Class FormTests
     Public Sub ContextMenuTodayDate_PutsTodayBackInAllBoxes()
         Dim atStart = GregBoxes() & " " & HijriBoxes() & " " & form.lblDate.Text
         SetGreg(2000, 1, 1)
-        form.MenuItem2.PerformClick()
+        form.mnuToday.PerformClick()
         Assert.Equal(atStart, GregBoxes() & " " & HijriBoxes() & " " & form.lblDate.Text)
     End Sub
 
