@@ -276,25 +276,25 @@ Public Class frmMain
 
         ' Returns the new moon of lunation n, moved to the evening the month is counted from, with
         ' its fraction kept. hijri_julian and julian_Hijri both count days from this value.
-        Dim trugma As Double ' Hold new moon phase data
+        Dim newMoon As Double ' Hold new moon phase data
         Dim WholeDays As Long ' Store whole days of MoonPhase result
         Dim SubVisible As Single ' Used to store the decimals of the new moon phase Julian day
 
-        trugma = MoonPhase(n, 0) ' Time of the new moon
-        WholeDays = Int(trugma)
-        SubVisible = trugma - WholeDays
+        newMoon = MoonPhase(n, 0) ' Time of the new moon
+        WholeDays = Int(newMoon)
+        SubVisible = newMoon - WholeDays
         ' Julian days start at noon, so a fraction of 0.5 or less puts the new moon before
         ' midnight, and the result moves one day later.
         If SubVisible <= .5 Then
-            chkVisible = trugma + 1
+            chkVisible = newMoon + 1
         Else
             ' Hours after midnight plus 3. Example: fraction 0.6 gives 5.4 and is kept; 0.65 gives
             ' 6.6 and moves a day. The cut-off fraction is 0.625.
             SubVisible = (SubVisible - 0.5) * 24 + 3
             If SubVisible > 6 Then
-                chkVisible = trugma + 1
+                chkVisible = newMoon + 1
             Else
-                chkVisible = trugma
+                chkVisible = newMoon
             End If
         End If
     End Function
