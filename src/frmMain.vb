@@ -100,7 +100,6 @@ Public Class frmMain
     ''' already hold the date being shown.
     ''' </summary>
     Public Function UpdateLabel(ByVal gDay, ByVal gMonth, ByVal gYear, ByVal hDay, ByVal hMonth, ByVal hYear) As String
-        Dim sRet As String 'The returned string, return type is string
         Dim sGYear, sHYear, sDay 'Store string for years and day
 
         ' Get the day of the week
@@ -138,8 +137,7 @@ Public Class frmMain
             Case Is < 0 ' Negative number means Before the Zero
                 sHYear = -(hYear) & " B.H." ' Make year positive then add extra text
         End Select
-        sRet = sDay & vbCrLf & gDay & " " & Greg_MonthName(gMonth) & " " & sGYear & vbCrLf & hDay & " " & Hijri_MonthName(hMonth) & " " & sHYear
-        Return sRet
+        Return sDay & vbCrLf & gDay & " " & Greg_MonthName(gMonth) & " " & sGYear & vbCrLf & hDay & " " & Hijri_MonthName(hMonth) & " " & sHYear
     End Function
 
     ''' <summary>
@@ -219,7 +217,6 @@ Public Class frmMain
     Public Function MoonPhase(ByVal n As Long, ByVal nph As Integer) As Double
         ' n = lunation index since January 1900
         ' nph, int number usually between 0 and 3 to select which phase
-        Dim dMPhas As Double
         Dim jdn, m, m1, f, sn, sm, sf, tt, xtra As Double
         ' tt counts lunations since the January 1900 new moon, in quarter steps per phase.
         ' Example: n = 10, nph = 2 gives tt = 10.5. An nph outside 0..3 reaches Case Else and
@@ -265,8 +262,7 @@ Public Class frmMain
                 Exit Function
         End Select
         ' Cut out the extra info in the decimal to get the wanted phase with time.
-        dMPhas = jdn + xtra - ((0.41 + 1.2053 * m + 0.4992 * f) / 1440)
-        MoonPhase = dMPhas
+        MoonPhase = jdn + xtra - ((0.41 + 1.2053 * m + 0.4992 * f) / 1440)
 
     End Function
     ' -----------------------------------------------------------------------
