@@ -415,7 +415,7 @@ Public Class frmMain
 
         ' Builds a Gregorian date after the reform and a Julian-calendar date before it, used only
         ' to estimate the lunation below.
-        If JD > 2299160 Then
+        If JD > JulianGregCorrectedReformation Then
             l = JD + 68569
             n = 4 * l \ 146097
             l = l - ((146097 * n + 3) \ 4)
