@@ -17,8 +17,8 @@ Partial Class frmMain
     Friend WithEvents nudYH As System.Windows.Forms.NumericUpDown
     Friend WithEvents lblGE As System.Windows.Forms.Label
     Friend WithEvents lblHE As System.Windows.Forms.Label
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblGA As System.Windows.Forms.Label
+    Friend WithEvents lblHA As System.Windows.Forms.Label
     Friend WithEvents mnuFile As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFileAbout As System.Windows.Forms.MenuItem
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
@@ -47,8 +47,8 @@ Partial Class frmMain
         Me.nudYH = New System.Windows.Forms.NumericUpDown
         Me.lblGE = New System.Windows.Forms.Label
         Me.lblHE = New System.Windows.Forms.Label
-        Me.Label1 = New System.Windows.Forms.Label
-        Me.Label2 = New System.Windows.Forms.Label
+        Me.lblGA = New System.Windows.Forms.Label
+        Me.lblHA = New System.Windows.Forms.Label
         Me.mnuMain = New System.Windows.Forms.MainMenu
         Me.mnuFile = New System.Windows.Forms.MenuItem
         Me.mnuFileExit = New System.Windows.Forms.MenuItem
@@ -70,8 +70,8 @@ Partial Class frmMain
         Me.Panel1.Controls.Add(Me.nudYH)
         Me.Panel1.Controls.Add(Me.lblGE)
         Me.Panel1.Controls.Add(Me.lblHE)
-        Me.Panel1.Controls.Add(Me.Label1)
-        Me.Panel1.Controls.Add(Me.Label2)
+        Me.Panel1.Controls.Add(Me.lblGA)
+        Me.Panel1.Controls.Add(Me.lblHA)
         Me.Panel1.Location = New System.Drawing.Point(2, 2)
         Me.Panel1.Size = New System.Drawing.Size(200, 138)
         '
@@ -144,19 +144,19 @@ Partial Class frmMain
         Me.lblHE.Size = New System.Drawing.Size(76, 20)
         Me.lblHE.Text = "Hijri"
         '
-        'Label1
+        'lblGA
         '
-        Me.Label1.Location = New System.Drawing.Point(110, 20)
-        Me.Label1.Size = New System.Drawing.Size(76, 20)
-        Me.Label1.Text = "ميلادي"
-        Me.Label1.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lblGA.Location = New System.Drawing.Point(110, 20)
+        Me.lblGA.Size = New System.Drawing.Size(76, 20)
+        Me.lblGA.Text = "ميلادي"
+        Me.lblGA.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
-        'Label2
+        'lblHA
         '
-        Me.Label2.Location = New System.Drawing.Point(110, 78)
-        Me.Label2.Size = New System.Drawing.Size(76, 20)
-        Me.Label2.Text = "هجري"
-        Me.Label2.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lblHA.Location = New System.Drawing.Point(110, 78)
+        Me.lblHA.Size = New System.Drawing.Size(76, 20)
+        Me.lblHA.Text = "هجري"
+        Me.lblHA.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'mnuMain
         '
