@@ -351,7 +351,7 @@ Public Class frmMain
         ' With the 1048 added below, Muharram 1405 is lunation 1048 after January 1900, since 1 +
         ' 1405 * 12 - 16861 = 0. The rounding Int(phase + day + 0.5) is undone in julian_Hijri by
         ' Int(JD - phase + 0.5), so the day survives a round trip.
-        n = iMonth + CLng(iYear) * 12 - 16861   ' Get no. of whole months
+        n = iMonth + iYear * 12 - 16861   ' Get no. of whole months
         ' Calculate Julian day number from the first of the month.
         JulianDay = Int(chkVisible(n + 1048) + iDay + 0.5)
     End Function
